@@ -19,7 +19,7 @@ Public Class Form1
 
         TextBox.Font = New Drawing.Font(My.Settings.DosFontName, My.Settings.DosFontSize)
 
-        lvData.Font = New Drawing.Font(My.Settings.DosFontName, My.Settings.DosFontSize)
+        lvData.Font = New Drawing.Font(My.Settings.lvDataFontName, My.Settings.lvDataFontSize)
 
         TextBox.ForeColor = Drawing.ColorTranslator.FromHtml(My.Settings.DosForeColor)
         TextBox.BackColor = Drawing.ColorTranslator.FromHtml(My.Settings.DosBackColor)

@@ -5,12 +5,20 @@ Public Class Form1Tests
     Private ReadOnly dms As String = IO.Path.Combine(map, "mail.dms")
     Private ReadOnly form As New Form1
 
+    ' Each run keeps its settings in a new folder, so the first save starts from the defaults as
+    ' on a first start of the program.
+    Shared Sub New()
+        Environment.SetEnvironmentVariable("XDG_DATA_HOME", IO.Path.Combine(IO.Path.GetTempPath(), IO.Path.GetRandomFileName()))
+    End Sub
+
     Public Sub New()
         IO.Directory.CreateDirectory(map)
     End Sub
 
     Public Sub Dispose() Implements IDisposable.Dispose
         form.Dispose()
+        ' Settings that a test changed without saving are dropped.
+        TstReader.My.Settings.Reload()
         IO.Directory.Delete(map, True)
     End Sub
 
@@ -61,5 +69,42 @@ Public Class Form1Tests
         form.lvData.Items(0).Selected = True
 
         Assert.Equal("╔═╗ Hi", form.TextBox.Text)
+    End Sub
+
+    <Fact>
+    Public Sub ClosingSavesTheTypedPathsAndKeepsTheDefaults()
+        form.Show()
+        form.DmsPath.Text = dms
+        form.MailPath.Text = map
+
+        form.Close()
+
+        ' A new settings object reads the saved settings, as the next start does.
+        With New TstReader.My.MySettings
+            Assert.Equal({dms, map, "Lucida Console", "LightGreen", "Black", "Lucida Console"},
+                         {.File, .Map, .DosFontName, .DosForeColor, .DosBackColor, .lvDataFontName})
+            Assert.Equal({12, 12}, {.DosFontSize, .lvDataFontSize})
+        End With
+    End Sub
+
+    <Fact>
+    Public Sub TheListGetsItsOwnFontAtLoad()
+        TstReader.My.Settings.lvDataFontName = FontFamily.GenericMonospace.Name
+        TstReader.My.Settings.lvDataFontSize = 9
+
+        form.Show()
+
+        Assert.Equal(FontFamily.GenericMonospace.Name, form.lvData.Font.Name)
+        Assert.Equal(9.0F, form.lvData.Font.Size)
+    End Sub
+
+    <Fact>
+    Public Sub OnlyAMonospaceFontPasses()
+        Dim isMonospace = GetType(Form1).GetMethod("IsMonospace", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+        Using monospace As New Font(FontFamily.GenericMonospace, 12), proportional As New Font(FontFamily.GenericSansSerif, 12)
+            Assert.True(CBool(isMonospace.Invoke(form, {monospace})))
+            Assert.False(CBool(isMonospace.Invoke(form, {proportional})))
+        End Using
     End Sub
 End Class
