@@ -89,11 +89,15 @@ Public Class Form1
         If Not IO.File.Exists(DmsPath.Text) Then
             MessageBox.Show("Database niet gevonden:" & vbCrLf & DmsPath.Text,
                         "Fout", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Voortgang.Visible = False
             Exit Sub
         End If
 
 
         Using br As New IO.BinaryReader(IO.File.OpenRead(DmsPath.Text))
+            ' The button stays off while the list fills, so a click during DoEvents cannot start
+            ' a second load inside this one.
+            Button4.Enabled = False
 
             ' Integer division drops a partial tail. For example, a 1000-byte file gives 7 records
             ' and 104 unread bytes.
@@ -165,9 +169,9 @@ Public Class Form1
                     MailItem.SubItems.Add(streng)
                     MailItem.SubItems.Add(datumtekst)
                     MailItem.SubItems.Add(tijdtekst)
-                    MailItem.SubItems.Add(Route)
                     MailItem.SubItems.Add(GebFrom)
                     MailItem.SubItems.Add(GebTo)
+                    MailItem.SubItems.Add(Route)
                     MailItem.SubItems.Add(Bericht)
 
                     lvData.Items.Add(MailItem)
@@ -190,11 +194,15 @@ Public Class Form1
                 StatusLabel1.Text = $"Record {Voortgang.Value} van {Voortgang.Maximum}"
                 ' DoEvents lets clicks and selections run while the list is still filling.
                 Application.DoEvents()
+                ' A window closed during DoEvents ends the program here. Under Mono, DoEvents takes
+                ' the request to end it from the queue, and the program would stay without window.
+                If IsDisposed Then End
 
             End While
 
         End Using
 
+        Button4.Enabled = True
         Voortgang.Visible = False
 
         For Each col As ColumnHeader In lvData.Columns

@@ -50,6 +50,13 @@ Public Class Form1Tests
     <Fact>
     Public Sub LijstLadenListsTheGoodRecordsInFileOrder()
         Dim nextYear As Short = CShort(Date.Now.Year + 1)
+        ' A second click while the list fills starts no second load.
+        Dim clickedAgain As Boolean = False
+        AddHandler form.StatusLabel1.TextChanged, Sub()
+                                                      If clickedAgain Then Return
+                                                      clickedAgain = True
+                                                      form.Button4.PerformClick()
+                                                  End Sub
         ' The years 1979 and the year after next are skipped, and the partial record at the end
         ' is not read.
         LoadList(Record(1234, 1980, "Eerste"), Record(1, 1979, "Te oud"), Record(5678, nextYear, "Tweede"),
@@ -57,8 +64,8 @@ Public Class Form1Tests
 
         Dim rows = form.lvData.Items.Cast(Of ListViewItem).Select(
             Function(row) String.Join("|", row.SubItems.Cast(Of ListViewItem.ListViewSubItem).Select(Function(cell) cell.Text)))
-        Assert.Equal({"1|B|N|1234|05-03-1980|14:30:07|ROUTE|VAN|NAAR|Eerste",
-                      $"2|B|N|5678|05-03-{nextYear}|14:30:07|ROUTE|VAN|NAAR|Tweede"}, rows)
+        Assert.Equal({"1|B|N|1234|05-03-1980|14:30:07|VAN|NAAR|ROUTE|Eerste",
+                      $"2|B|N|5678|05-03-{nextYear}|14:30:07|VAN|NAAR|ROUTE|Tweede"}, rows)
     End Sub
 
     <Fact>
