@@ -127,9 +127,9 @@ Public Class Form1
                     Dim dag As Byte = br.ReadByte()
                     Dim maand As Byte = br.ReadByte()
 
-                    Dim uur As Byte = br.ReadByte()
                     Dim minuut As Byte = br.ReadByte()
-                    ' This byte sits between minute and second and is read only to keep later
+                    Dim uur As Byte = br.ReadByte()
+                    ' This byte sits between hour and second and is read only to keep later
                     ' offsets aligned.
                     br.ReadByte()
                     Dim seconde As Byte = br.ReadByte()
@@ -157,7 +157,7 @@ Public Class Form1
                                             dag, maand, jaartal)
 
                     Dim tijdtekst As String = String.Format("{0:D2}:{1:D2}:{2:D2}",
-                                            minuut, uur, seconde)
+                                            uur, minuut, seconde)
 
 
                     Dim streng As String = timestamp.ToString()
