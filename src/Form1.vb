@@ -118,9 +118,9 @@ Public Class Form1
                     ' Each record is exactly 128 bytes: 14 bytes of codes, number, date and time,
                     ' then strings of 7, 7, 7 and 61 bytes, one status byte, and strings of 7, 13,
                     ' 7 and 4 bytes. Changing any width shifts every later field.
-                    Dim code0 As Char = Chr(br.ReadByte())
-                    Dim code1 As Char = Chr(br.ReadByte())
-                    Dim timestamp As Integer = br.ReadInt32()
+                    Dim berichtType As Char = Chr(br.ReadByte())
+                    Dim berichtStatus As Char = Chr(br.ReadByte())
+                    Dim berichtNummer As Integer = br.ReadInt32()
 
                     Dim jaartal As Short = br.ReadInt16()
 
@@ -137,7 +137,7 @@ Public Class Form1
                     Dim GebFrom As String = ReadFixedString(br, 7)
                     Dim GebTo As String = ReadFixedString(br, 7)
                     Dim Route As String = ReadFixedString(br, 7)
-                    Dim Bericht As String = ReadFixedString(br, 61)
+                    Dim Titel As String = ReadFixedString(br, 61)
 
                     Dim statusPrint As Char = Chr(br.ReadByte())
                     Dim Via As String = ReadFixedString(br, 7)
@@ -160,19 +160,18 @@ Public Class Form1
                                             uur, minuut, seconde)
 
 
-                    Dim streng As String = timestamp.ToString()
                     Dim MailItem As New ListViewItem(RecordNummer.ToString)
-                    MailItem.SubItems.Add(code0)
-                    MailItem.SubItems.Add(code1)
+                    MailItem.SubItems.Add(berichtType)
+                    MailItem.SubItems.Add(berichtStatus)
                     ' The number goes in sub-item 3, which the selection handler reads to build
                     ' the message file name. Keep both positions in step.
-                    MailItem.SubItems.Add(streng)
+                    MailItem.SubItems.Add(berichtNummer.ToString())
                     MailItem.SubItems.Add(datumtekst)
                     MailItem.SubItems.Add(tijdtekst)
                     MailItem.SubItems.Add(GebFrom)
                     MailItem.SubItems.Add(GebTo)
                     MailItem.SubItems.Add(Route)
-                    MailItem.SubItems.Add(Bericht)
+                    MailItem.SubItems.Add(Titel)
 
                     lvData.Items.Add(MailItem)
                     ' Numbering advances only for added records, so "Nr" counts shown rows, not
