@@ -42,11 +42,10 @@ Public Class Form1
             opf.CheckPathExists = True
             opf.Multiselect = False
             If opf.ShowDialog() = DialogResult.OK Then
-                Dim file As String = opf.FileName
                 My.Settings.File = opf.FileName
 
                 My.Settings.Save()
-                DmsPath.Text = file
+                DmsPath.Text = opf.FileName
             End If
         End Using
     End Sub
@@ -57,12 +56,11 @@ Public Class Form1
             fob.Description = "Kies een map"
             fob.ShowNewFolderButton = True
             If fob.ShowDialog() = DialogResult.OK Then
-                Dim MyDir As String = fob.SelectedPath
                 My.Settings.Map = fob.SelectedPath
 
                 My.Settings.Save()
 
-                MailPath.Text = MyDir
+                MailPath.Text = fob.SelectedPath
 
             End If
         End Using
@@ -266,10 +264,8 @@ Public Class Form1
             col.Width = -2
         Next
 
-        Dim total As Integer = 0
         For i As Integer = 0 To lvData.Columns.Count - 2
             lvData.Columns(i).Width = -2
-            total += lvData.Columns(i).Width
         Next
 
     End Sub
@@ -323,20 +319,16 @@ Public Class Form1
 
     Private Sub Form1_SizeChanged_1(sender As Object, e As EventArgs) Handles Me.SizeChanged
         If Me.WindowState = FormWindowState.Maximized Then
-            Dim total As Integer = 0
             For i As Integer = 0 To lvData.Columns.Count - 2
                 lvData.Columns(i).Width = -2
-                total += lvData.Columns(i).Width
             Next
         End If
 
     End Sub
 
     Private Sub Form1_Resize(sender As Object, e As EventArgs) Handles Me.Resize
-        Dim total As Integer = 0
         For i As Integer = 0 To lvData.Columns.Count - 2
             lvData.Columns(i).Width = -2
-            total += lvData.Columns(i).Width
         Next
 
         ' The other columns are autosized first so the remaining width is measured against their
